@@ -251,6 +251,7 @@ Public Class MDIMain
         ColorDialog1.Color = Me.ForeColor
         ColorDialog1.ShowDialog()
         MarketWatch.dgvmarket.RowsDefaultCellStyle.ForeColor = ColorDialog1.Color
+        MWFColor = ColorDialog1.Color
         Me.ForeColor = ColorDialog1.Color
         SaveToFile()
     End Sub
@@ -259,6 +260,7 @@ Public Class MDIMain
         ColorDialog1.Color = Me.BackColor
         ColorDialog1.ShowDialog()
         MarketWatch.dgvmarket.RowsDefaultCellStyle.BackColor = ColorDialog1.Color
+        MWBColor = ColorDialog1.Color
         Me.BackColor = ColorDialog1.Color
         SaveToFile()
 

@@ -159,6 +159,7 @@ Public Class frmMarketWatch
             sr = New StreamReader(st)
             answer = sr.ReadLine
             answer = Trim(answer)
+            AlertMes = answer
             sr.Close()
 
             If headerdata <> "" Then

@@ -1,0 +1,11 @@
+Public Class frmAboutUs
+
+    Private Sub frmAboutUs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        lblname.Text = MDIMain.Text
+        lblversion.Text = "Version " & Application.ProductVersion
+    End Sub
+
+    Private Sub cmdok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdok.Click
+        Me.Close()
+    End Sub
+End Class
