@@ -39,6 +39,9 @@ Public Class JobTests
     Public Sub ExitJob()
         Ui.Start()
         OpenMarketWatch()
+        For Each name In {"User", "Pass", "ServerIP"}
+            Application.CommonAppDataRegistry.DeleteValue(name, False)
+        Next
         Reply = DialogResult.Yes
         Run(Sub() Main.mnuexit.PerformClick())
         Assert.Equal({"Ralridor SMS Live: Are You Sure Want To Quit From This Application ?"}, Said)
@@ -82,9 +85,7 @@ Public Class JobTests
     Public Sub IpChange()
         Ui.Start()
         OpenMarketWatch(live:=True)
-        Dim other = CType(WebRequest.Create("http://127.0.0.2:" & Port & "/live/M/Login.aspx?username=demo&password=pass1"), HttpWebRequest)
-        other.ServicePoint.BindIPEndPointDelegate = Function(point, remote, retries) New IPEndPoint(IPAddress.Parse("127.0.0.2"), 0)
-        other.GetResponse().Close()
+        LogInElsewhere()
         Assert.True(WaitFor(Function() Not MarketWatch.Timer1.Enabled, 10))
         Assert.Equal({"IP Address Change: Your IP Address Changed. Please Logout and Login again."}, Said)
     End Sub

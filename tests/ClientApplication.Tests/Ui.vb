@@ -147,6 +147,13 @@ Module Ui
             End Sub)
     End Sub
 
+    'The same user logging in from another address, 127.0.0.2
+    Sub LogInElsewhere()
+        Dim other = CType(WebRequest.Create("http://127.0.0.2:" & Port & "/live/M/Login.aspx?username=demo&password=pass1"), HttpWebRequest)
+        other.ServicePoint.BindIPEndPointDelegate = Function(point, remote, retries) New IPEndPoint(IPAddress.Parse("127.0.0.2"), 0)
+        other.GetResponse().Close()
+    End Sub
+
     'Logs in and opens View > MarketWatch; without live, its timer is stopped and Tick refreshes it
     Sub OpenMarketWatch(Optional ByVal live As Boolean = False)
         Connect()
