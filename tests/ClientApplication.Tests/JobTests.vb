@@ -19,7 +19,10 @@ Public Class JobTests
     Public Sub Clock()
         Ui.Start()
         Run(Sub() Main.lbltime.Text = "")
-        Assert.True(WaitFor(Function() Main.lbltime.Text = "Time---" & Now.ToLongTimeString(), 3))
+        Assert.True(WaitFor(Function() Main.lbltime.Text <> "", 3))
+        Dim shown = Ask(Function() Main.lbltime.Text)
+        Assert.StartsWith("Time---", shown)
+        Assert.InRange((Now - Date.Parse(shown.Substring(7))).TotalSeconds, 0, 3)
     End Sub
 
     <Fact>
@@ -67,7 +70,11 @@ Public Class JobTests
         Ui.Start()
         OpenMarketWatch(live:=True)
         Rates("GOLD,100,101,101.5,102,99", "SILVER,50,51,49.5,52,49", "ZINC,10,11,10.5,12,9")
-        Assert.True(WaitFor(Function() CStr(MarketWatch.dgvmarket.Rows(1).Cells(3).Value) = "49.5", 5))
+        'The timer stops at the refresh that brings the new values, so that the next leaves them be
+        Assert.True(WaitFor(Function()
+                                MarketWatch.Timer1.Enabled = CStr(MarketWatch.dgvmarket.Rows(1).Cells(3).Value) <> "49.5"
+                                Return Not MarketWatch.Timer1.Enabled
+                            End Function, 5))
         Assert.Equal({"101.5 Green/White", "49.5 Red/White", "10.5 Black/White"}, {Cell(0, 3), Cell(1, 3), Cell(2, 3)})
     End Sub
 
