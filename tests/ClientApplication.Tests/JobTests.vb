@@ -59,9 +59,8 @@ Public Class JobTests
     Public Sub MarketWatchJob()
         Ui.Start()
         OpenMarketWatch()
-        Assert.Equal("Item Bid Ask LTP High Low|GOLD SILVER ZINC|Maximized True True True", Ask(Function() String.Join(" ", MarketWatch.dgvmarket.Columns.Cast(Of DataGridViewColumn)().Take(6).Select(Function(c) c.HeaderText)) & "|" &
-                     String.Join(" ", MarketWatch.dgvmarket.Rows.Cast(Of DataGridViewRow)().Take(3).Select(Function(r) r.Cells(0).Value)) & "|" &
-                     String.Join(" ", MarketWatch.WindowState, MarketWatch.MdiParent Is Main, MarketWatch.mnuexcel.Enabled, Main.SettingsMenu.Enabled)))
+        Assert.Equal("Item Bid Ask LTP High Low|GOLD SILVER ZINC|Maximized True True True", Ask(Function() String.Join(" ", MarketWatch.dgvmarket.Columns.Cast(Of DataGridViewColumn)().Take(6).Select(Function(c) c.HeaderText))) & "|" & Scripts() & "|" &
+                     Ask(Function() String.Join(" ", MarketWatch.WindowState, MarketWatch.MdiParent Is Main, MarketWatch.mnuexcel.Enabled, Main.SettingsMenu.Enabled)))
         Assert.Equal(4, Ask(Function() MarketWatch.dgvmarket.RowCount))
     End Sub
 
@@ -149,7 +148,7 @@ Public Class JobTests
             End Sub)
         Tick()
         Assert.Equal("GOLD" & vbCrLf & "ZINC" & vbCrLf, File.ReadAllText(Beside("RowSettings.txt")))
-        Assert.Equal("GOLD ZINC", Ask(Function() String.Join(" ", MarketWatch.dgvmarket.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(0).Value))))
+        Assert.Equal("GOLD ZINC", Scripts())
     End Sub
 
     <Fact>

@@ -46,7 +46,7 @@ Public Class RuleTests
         Ui.Start()
         File.WriteAllText(Beside("RowSettings.txt"), "ZINC" & vbCrLf & "GOLD" & vbCrLf)
         OpenMarketWatch()
-        Assert.Equal("ZINC GOLD|3", Ask(Function() String.Join(" ", MarketWatch.dgvmarket.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(0).Value))) & "|" & TotItem)
+        Assert.Equal("ZINC GOLD|3", Scripts() & "|" & TotItem)
     End Sub
 
     <Fact>

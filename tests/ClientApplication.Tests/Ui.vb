@@ -168,6 +168,11 @@ Module Ui
         Run(Sub() GetType(frmMarketWatch).GetMethod("Timer1_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(MarketWatch, {Nothing, EventArgs.Empty}))
     End Sub
 
+    'The scripts the grid shows, in order
+    Function Scripts() As String
+        Return Ask(Function() String.Join(" ", MarketWatch.dgvmarket.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(0).Value)))
+    End Function
+
     'A grid cell's value and colours, as "value back/fore"
     Function Cell(ByVal row As Integer, ByVal column As Integer) As String
         Return Ask(Function()
