@@ -4,6 +4,7 @@ Imports NDde.Client
 Imports NDde.Server
 Imports System.IO
 Imports System.Net
+Imports System.Security.Cryptography
 Imports System.Windows.Forms
 #End Region 'Imports 
 
@@ -48,7 +49,7 @@ Public Class MDIMain
         Try
             Dim obj As System.IO.FileInfo = New System.IO.FileInfo(AppPath & "\Settings.txt")
             If obj.Exists = True Then
-                Dim sr As New StreamReader(AppPath & "\Settings.txt")
+                Using sr As New StreamReader(AppPath & "\Settings.txt")
                 s1 = sr.ReadLine()
                 If (s1 <> "") Then
                     tc = System.ComponentModel.TypeDescriptor.GetConverter(GetType(Font))
@@ -57,9 +58,9 @@ Public Class MDIMain
                     MWFont = New Font("Verdana", 12, FontStyle.Regular)
                 End If
 
+                tc = System.ComponentModel.TypeDescriptor.GetConverter(GetType(Color))
                 s1 = sr.ReadLine()
                 If (s1 <> "") Then
-                    tc = System.ComponentModel.TypeDescriptor.GetConverter(GetType(Color))
                     MWFColor = CType(tc.ConvertFrom(s1), Color)
                 Else
                     MWFColor = Color.Black
@@ -107,6 +108,7 @@ Public Class MDIMain
 
                 StrCol = sr.ReadLine
                 sr.Close()
+                End Using
 
             Else
                 MWFont = New Font("Verdana", 12, FontStyle.Regular)
@@ -130,14 +132,14 @@ Public Class MDIMain
             Dim sw As New StreamWriter(AppPath & "\Settings.txt")
 
             tc = System.ComponentModel.TypeDescriptor.GetConverter(GetType(Font))
-            s1 = tc.ConvertToString(MarketWatch.dgvmarket.Font)
+            s1 = tc.ConvertToString(MWFont)
             sw.WriteLine(s1)
 
             tc = System.ComponentModel.TypeDescriptor.GetConverter(GetType(Color))
-            s1 = tc.ConvertToString(MarketWatch.dgvmarket.RowsDefaultCellStyle.ForeColor)
+            s1 = tc.ConvertToString(MWFColor)
             sw.WriteLine(s1)
 
-            s1 = tc.ConvertToString(MarketWatch.dgvmarket.RowsDefaultCellStyle.BackColor)
+            s1 = tc.ConvertToString(MWBColor)
             sw.WriteLine(s1)
 
             s1 = tc.ConvertToString(HighColor)
@@ -193,12 +195,12 @@ Public Class MDIMain
                 Exit Sub
             End If
             If LoggedIn = True Then
-                Application.CommonAppDataRegistry.SetValue("User", UName)
-                Application.CommonAppDataRegistry.SetValue("Pass", PWord)
-                Application.CommonAppDataRegistry.SetValue("ServerIP", ServerIP)
+                Application.UserAppDataRegistry.SetValue("User", UName)
+                Application.UserAppDataRegistry.SetValue("Pass", ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(PWord), Nothing, DataProtectionScope.CurrentUser))
+                Application.UserAppDataRegistry.SetValue("ServerIP", ServerIP)
                 SaveToFile()
                 urlstr = "http://service.example/live/M/Logout.aspx"
-                newurlstr = urlstr & "?username=" & UName & "&password=" & PWord
+                newurlstr = urlstr & "?username=" & Uri.EscapeDataString(UName) & "&password=" & Uri.EscapeDataString(PWord)
                 'Create the request object of the URL created by the user
                 request = HttpWebRequest.Create(newurlstr)
                 'Obtain the response stream back
@@ -326,7 +328,7 @@ Public Class MDIMain
 
                 For i = 0 To MarketWatch.dgvmarket.Columns.Count - 1 Step 1
 
-                    If (StrCol.Contains(MarketWatch.dgvmarket.Columns(i).HeaderText)) Then
+                    If (StrCol.Contains("'" & MarketWatch.dgvmarket.Columns(i).HeaderText & "'")) Then
 
                         MarketWatch.dgvmarket.Columns(i).Visible = True
                     End If
@@ -386,7 +388,7 @@ Public Class MDIMain
     Private Sub AllAlertsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllAlertsToolStripMenuItem.Click
         Try
             urlstr = "http://service.example/live/M/Alerts/GetAllAlerts.aspx"
-            newurlstr = urlstr & "?username=" & UName & "&password=" & PWord
+            newurlstr = urlstr & "?username=" & Uri.EscapeDataString(UName) & "&password=" & Uri.EscapeDataString(PWord)
             request = HttpWebRequest.Create(newurlstr)
             'Obtain the response stream back
             response = request.GetResponse()
@@ -405,6 +407,7 @@ Public Class MDIMain
 
 
         Catch ex As Exception
+            If response IsNot Nothing Then response.Close()
             MsgBox(ex.Message & ex.Source, , "Error")
         End Try
     End Sub

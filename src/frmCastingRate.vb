@@ -2,7 +2,7 @@ Imports System.IO
 
 Public Class frmCastingRate
     ''' <summary>
-    ''' i, arr and str are shared by FillCombo, load and save. The arr bound is unused because Split
+    ''' i, arr and str are shared by FillCombo, load and save. The arr bound is unused because CostFields
     ''' replaces the array.
     ''' </summary>
     Dim i As Integer
@@ -47,13 +47,14 @@ Public Class frmCastingRate
             If inf.Exists Then
                 Dim oread As System.IO.StreamReader
                 oread = New System.IO.StreamReader(AppPath & "\CostSettings.txt")
+                Using oread
                 i = 1
                 Do Until oread.EndOfStream
                     str = oread.ReadLine()
-                    ' Fields are split on every comma, so a comma inside the item or display text
-                    ' shifts the fields. A line with fewer than three fields throws, and loading
-                    ' stops at the message box.
-                    arr = str.Split(",")
+                    ' The item ends at the first comma and the cost follows the last, so the display
+                    ' text keeps its own commas. A line with fewer than three fields throws, and
+                    ' loading stops at the message box.
+                    arr = CostFields(str)
                     Select Case i
                         Case Is = 1
                             ' Ticking the box raises CheckedChanged, which shows the row's panel.
@@ -98,6 +99,7 @@ Public Class frmCastingRate
                     i = i + 1
                 Loop
                 oread.Close()
+                End Using
             End If
         Catch ex As Exception
             MsgBox(ex.Message & ex.StackTrace, , "Error in Load Costing")
@@ -136,10 +138,11 @@ Public Class frmCastingRate
             ' AItem, while its Item and ItemVal keep their earlier values.
             AItem1 = "" : AItem2 = "" : AItem3 = "" : AItem4 = "" : AItem5 = "" : AItem6 = "" : AItem7 = ""
             Dim ofileread As New System.IO.StreamReader(AppPath & "\CostSettings.txt")
+            Using ofileread
             i = 1
             Do While ofileread.EndOfStream = False
                 str = ofileread.ReadLine()
-                arr = str.Split(",")
+                arr = CostFields(str)
                 ' Slots fill in file order, the same packing as on load, so the AItem slot numbers
                 ' need not match the row numbers on screen.
                 Select Case i
@@ -161,6 +164,7 @@ Public Class frmCastingRate
                 i = i + 1
             Loop
             ofileread.Close()
+            End Using
             MsgBox("Costing Rate Saved", , "Save")
         Catch ex As Exception
             MsgBox(ex.Message & ex.StackTrace, , "Error in Save Costing")

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Security.Cryptography
 
 Public Class frmLogin
     Dim request As System.Net.WebRequest
@@ -8,9 +9,10 @@ Public Class frmLogin
 
     Private Sub frmLogin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'What File > Exit stored at the last log out
-        txtuser.Text = Application.CommonAppDataRegistry.GetValue("User")
-        txtpass.Text = Application.CommonAppDataRegistry.GetValue("Pass")
-        txtserver.Text = Application.CommonAppDataRegistry.GetValue("ServerIP")
+        txtuser.Text = Application.UserAppDataRegistry.GetValue("User")
+        Dim pass = Application.UserAppDataRegistry.GetValue("Pass")
+        If pass IsNot Nothing Then txtpass.Text = System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(pass, Nothing, DataProtectionScope.CurrentUser))
+        txtserver.Text = Application.UserAppDataRegistry.GetValue("ServerIP")
     End Sub
 
     Private Sub cmdlogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdlogin.Click
@@ -18,7 +20,7 @@ Public Class frmLogin
             UName = txtuser.Text
             PWord = txtpass.Text
             ServerIP = txtserver.Text
-            request = System.Net.WebRequest.Create("http://" & ServerIP & "/live/M/Login.aspx?username=" & UName & "&password=" & PWord)
+            request = System.Net.WebRequest.Create("http://" & ServerIP & "/live/M/Login.aspx?username=" & Uri.EscapeDataString(UName) & "&password=" & Uri.EscapeDataString(PWord))
             response = CType(request.GetResponse(), System.Net.HttpWebResponse)
             sr = New StreamReader(response.GetResponseStream())
             answer = sr.ReadLine

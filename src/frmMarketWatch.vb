@@ -45,7 +45,7 @@ Public Class frmMarketWatch
             first = True
             exl = False
             urlstr = "http://www.marketfeed.example/ralridorlive/M/ExcelEnable.aspx"
-            newurlstr = urlstr + "?username=" + UName + "&password=" + PWord
+            newurlstr = urlstr + "?username=" + Uri.EscapeDataString(UName) + "&password=" + Uri.EscapeDataString(PWord)
             request = System.Net.WebRequest.Create(newurlstr)
             response = CType(request.GetResponse(), System.Net.HttpWebResponse)
             headerdata = response.GetResponseHeader("ExcelEnable")
@@ -74,7 +74,7 @@ Public Class frmMarketWatch
                     dgvmarket.Columns(i).Visible = False
                 Next
                 For i = 0 To dgvmarket.Columns.Count - 1
-                    If StrCol.Contains(dgvmarket.Columns(i).HeaderText) Then
+                    If StrCol.Contains("'" & dgvmarket.Columns(i).HeaderText & "'") Then
                         dgvmarket.Columns(i).Visible = True
                     End If
                 Next
@@ -87,11 +87,11 @@ Public Class frmMarketWatch
     Private Sub ReadCostingRate()
         Dim info As New FileInfo(AppPath & "\CostSettings.txt")
         If info.Exists Then
-            Dim sr As New StreamReader(AppPath & "\CostSettings.txt")
+            Using sr As New StreamReader(AppPath & "\CostSettings.txt")
             i = 1
             Do While Not sr.EndOfStream
                 str = sr.ReadLine
-                a = str.Split(",")
+                a = CostFields(str)
                 Select Case i
                     Case 1
                         AItem1 = a(0)
@@ -124,6 +124,7 @@ Public Class frmMarketWatch
                 End Select
                 i = i + 1
             Loop
+            End Using
         End If
     End Sub
     Public Function FindTime(ByVal line0 As String) As String
@@ -150,7 +151,7 @@ Public Class frmMarketWatch
     Private Sub ReadData()
         Try
             urlstr = "http://www.marketfeed.example/ralridorlive/M/ViewInfo.aspx"
-            newurlstr = urlstr + "?username=" + UName
+            newurlstr = urlstr + "?username=" + Uri.EscapeDataString(UName)
             request = System.Net.WebRequest.Create(newurlstr)
             request.Timeout = 5000
             response = CType(request.GetResponse(), System.Net.HttpWebResponse)
@@ -291,9 +292,11 @@ Public Class frmMarketWatch
                                             k = k + 1
                                         End If
                                     Next
+                                    match = True
                                     Exit For
                                 End If
                             Next
+                            If Not match Then Continue For
                             If AItem1 <> "" Then
                                 If a(0) = AItem1 Then
                                     NewVal1 = dgvmarket.Rows(p - 2).Cells(ltpcol).Value + ItemVal1
@@ -417,6 +420,7 @@ Public Class frmMarketWatch
             End If
 
         Catch ex As Exception
+            If response IsNot Nothing Then response.Close()
         End Try
     End Sub
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick

@@ -16,4 +16,11 @@ Module modGlobal
     Public MarketWatch As frmMarketWatch
     Public RSetting As frmRowSetting
     Public CastingRate As frmCastingRate
+
+    'A line of CostSettings.txt: the item up to the first comma, the cost after the last, and the display
+    'text, commas and all, between them
+    Public Function CostFields(ByVal line As String) As String()
+        Dim first = line.IndexOf(","), last = line.LastIndexOf(",")
+        Return {line.Substring(0, first), line.Substring(first + 1, last - first - 1), line.Substring(last + 1)}
+    End Function
 End Module

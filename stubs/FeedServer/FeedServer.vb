@@ -47,10 +47,10 @@ Module FeedServer
                     body = "True"
                 End If
             Case "logout.aspx"
-                sessions.Remove(user)
+                If Account(user, password) IsNot Nothing Then sessions.Remove(user)
                 body = "True"
             Case "getallalerts.aspx"
-                body = String.Join("<br />", AlertsOf(user))
+                body = If(Account(user, password) Is Nothing, "Invalid user name or password.", String.Join("<br />", AlertsOf(user)))
             Case "excelenable.aspx"
                 Dim fields = Account(user, password)
                 body = If(fields IsNot Nothing AndAlso fields(2) = "True", "True", "False")

@@ -1,5 +1,7 @@
 Imports System.IO
 Imports System.Net
+Imports System.Security.Cryptography
+Imports System.Text
 Imports Client_Application
 Imports Xunit
 
@@ -28,13 +30,13 @@ Public Class JobTests
     <Fact>
     Public Sub LogInJob()
         Ui.Start()
-        Application.CommonAppDataRegistry.SetValue("User", "demo")
-        Application.CommonAppDataRegistry.SetValue("Pass", "pass1")
-        Application.CommonAppDataRegistry.SetValue("ServerIP", "127.0.0.1:" & Port)
+        Application.UserAppDataRegistry.SetValue("User", "demo")
+        Application.UserAppDataRegistry.SetValue("Pass", ProtectedData.Protect(Encoding.UTF8.GetBytes("p&ss+1"), Nothing, DataProtectionScope.CurrentUser))
+        Application.UserAppDataRegistry.SetValue("ServerIP", "127.0.0.1:" & Port)
         Run(Sub() Main.mnuconnect.PerformClick())
-        Assert.Equal("demo pass1 127.0.0.1:" & Port, Ask(Function() String.Join(" ", Login.txtuser.Text, Login.txtpass.Text, Login.txtserver.Text)))
+        Assert.Equal("demo p&ss+1 127.0.0.1:" & Port, Ask(Function() String.Join(" ", Login.txtuser.Text, Login.txtpass.Text, Login.txtserver.Text)))
         Run(Sub() Login.cmdlogin.PerformClick())
-        Assert.Equal("True demo pass1 127.0.0.1:" & Port & " Connected True True", String.Join(" ", LoggedIn, UName, PWord, ServerIP,
+        Assert.Equal("True demo p&ss+1 127.0.0.1:" & Port & " Connected True True", String.Join(" ", LoggedIn, UName, PWord, ServerIP,
                      Ask(Function() String.Join(" ", Main.lblconnection.Text, Main.ViewMenu.Enabled, Login.IsDisposed))))
     End Sub
 
@@ -44,12 +46,15 @@ Public Class JobTests
         OpenMarketWatch()
         For Each name In {"User", "Pass", "ServerIP"}
             Application.CommonAppDataRegistry.DeleteValue(name, False)
+            Application.UserAppDataRegistry.DeleteValue(name, False)
         Next
         Reply = DialogResult.Yes
         Run(Sub() Main.mnuexit.PerformClick())
         Assert.Equal({"Ralridor SMS Live: Are You Sure Want To Quit From This Application ?"}, Said)
-        Assert.Equal("demo pass1 127.0.0.1:" & Port, String.Join(" ", Application.CommonAppDataRegistry.GetValue("User"),
-                     Application.CommonAppDataRegistry.GetValue("Pass"), Application.CommonAppDataRegistry.GetValue("ServerIP")))
+        'Kept for this user alone, the password encrypted for this user
+        Dim stored = Application.UserAppDataRegistry
+        Assert.Equal("demo 127.0.0.1:" & Port & " True", String.Join(" ", stored.GetValue("User"), stored.GetValue("ServerIP"), Application.CommonAppDataRegistry.GetValue("Pass") Is Nothing))
+        Assert.Equal("p&ss+1", Encoding.UTF8.GetString(ProtectedData.Unprotect(stored.GetValue("Pass"), Nothing, DataProtectionScope.CurrentUser)))
         Assert.Equal(8, File.ReadAllLines(Beside("Settings.txt")).Length)
         Assert.Equal("You are not logged in.", WebRequest.Create("http://www.marketfeed.example/ralridorlive/M/ViewInfo.aspx?username=demo").GetResponse().Headers("Data"))
         Assert.True(Main.IsDisposed)
@@ -115,14 +120,14 @@ Public Class JobTests
         Run(Sub()
                 CastingRate.chk1.Checked = True
                 CastingRate.cmbitem1.Text = "GOLD"
-                CastingRate.txtitem1.Text = "Gold+"
+                CastingRate.txtitem1.Text = "Gold, 10g"
                 CastingRate.txtval1.Text = "10"
                 CastingRate.cmdsave.PerformClick()
                 CastingRate.Close()
             End Sub)
         Tick()
         Run(Sub() Main.mnuaddcolumn.PerformClick())
-        Assert.Equal("Save: Costing Rate Saved|GOLD,Gold+,10|Gold+110.5|GOLD SILVER ZINC|True GOLD Gold+ 10", String.Join("|", Said(0), File.ReadAllText(Beside("CostSettings.txt")).Trim(), Ask(Function() Main.lblval1.Text),
+        Assert.Equal("Save: Costing Rate Saved|GOLD,Gold, 10g,10|Gold, 10g110.5|GOLD SILVER ZINC|True GOLD Gold, 10g 10", String.Join("|", Said(0), File.ReadAllText(Beside("CostSettings.txt")).Trim(), Ask(Function() Main.lblval1.Text),
                      Ask(Function() String.Join(" ", CastingRate.cmbitem1.Items.Cast(Of String)())),
                      Ask(Function() String.Join(" ", CastingRate.chk1.Checked, CastingRate.cmbitem1.Text, CastingRate.txtitem1.Text, CastingRate.txtval1.Text))))
     End Sub

@@ -8,8 +8,8 @@ Public Class RuleTests
     Public Sub SettingsDefaultsWithoutTheFileAndForBlankLines()
         Ui.Start()
         Assert.Equal("12 White Black Green Red White White True", String.Join(" ", MWFont.Size, MWFColor.Name, MWBColor.Name, HighColor.Name, LowColor.Name, ForeHigh.Name, ForeLow.Name, StrCol Is Nothing))
-        Ui.Start("Arial, 10pt" & vbLf & vbLf & vbLf & vbLf & vbLf & vbLf & vbLf & vbLf)
-        Assert.Equal("10 Black White Green Red White White", String.Join(" ", MWFont.Size, MWFColor.Name, MWBColor.Name, HighColor.Name, LowColor.Name, ForeHigh.Name, ForeLow.Name))
+        Ui.Start("Arial, 10pt" & vbLf & vbLf & "Yellow" & vbLf & vbLf & vbLf & vbLf & vbLf & vbLf)
+        Assert.Equal("10 Black Yellow Green Red White White", String.Join(" ", MWFont.Size, MWFColor.Name, MWBColor.Name, HighColor.Name, LowColor.Name, ForeHigh.Name, ForeLow.Name))
     End Sub
 
     <Fact>
@@ -24,12 +24,12 @@ Public Class RuleTests
     <Fact>
     Public Sub CostingSumsOnLoadAndOnRefresh()
         Ui.Start()
-        File.WriteAllText(Beside("CostSettings.txt"), "SILVER,Ag ,5" & vbLf & "ZINC,Zn ,0.5" & vbLf)
+        File.WriteAllText(Beside("CostSettings.txt"), "SILVER,Ag, fine ,5" & vbLf & "ZINC,Zn ,0.5" & vbLf)
         OpenMarketWatch()
-        Assert.Equal("Ag 55.5|Zn 11|", Ask(Function() Main.lblval1.Text & "|" & Main.lblval2.Text & "|" & Main.lblval3.Text))
+        Assert.Equal("Ag, fine 55.5|Zn 11|", Ask(Function() Main.lblval1.Text & "|" & Main.lblval2.Text & "|" & Main.lblval3.Text))
         Rates("GOLD,100,101,100.5,102,99", "SILVER,50,51,60,52,49", "ZINC,10,11,10.5,12,9")
         Tick()
-        Assert.Equal("Ag 65", Ask(Function() Main.lblval1.Text))
+        Assert.Equal("Ag, fine 65", Ask(Function() Main.lblval1.Text))
     End Sub
 
     <Fact>

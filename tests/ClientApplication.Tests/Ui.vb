@@ -32,7 +32,7 @@ Module Ui
         For Each field In GetType(modGlobal).GetFields()
             field.SetValue(Nothing, If(field.FieldType.IsArray, Array.CreateInstance(GetType(String), 501), Nothing))
         Next
-        File.WriteAllText(Feed("users.txt"), "demo,pass1,True" & vbLf & "viewer,pass2,False" & vbLf)
+        File.WriteAllText(Feed("users.txt"), "demo,p&ss+1,True" & vbLf & "viewer,pass2,False" & vbLf)
         Rates("GOLD,100,101,100.5,102,99", "SILVER,50,51,50.5,52,49", "ZINC,10,11,10.5,12,9")
         File.WriteAllText(Feed("alerts.txt"), "demo,Welcome" & vbLf)
         Directory.CreateDirectory(Feed("Excel"))
@@ -137,7 +137,7 @@ Module Ui
     End Function
 
     'File > Connect, filled in and sent to the feed service stand-in
-    Sub Connect(Optional ByVal user As String = "demo", Optional ByVal password As String = "pass1")
+    Sub Connect(Optional ByVal user As String = "demo", Optional ByVal password As String = "p&ss+1")
         Run(Sub() Main.mnuconnect.PerformClick())
         Run(Sub()
                 Login.txtuser.Text = user
@@ -149,7 +149,7 @@ Module Ui
 
     'The same user logging in from another address, 127.0.0.2
     Sub LogInElsewhere()
-        Dim other = CType(WebRequest.Create("http://127.0.0.2:" & Port & "/live/M/Login.aspx?username=demo&password=pass1"), HttpWebRequest)
+        Dim other = CType(WebRequest.Create("http://127.0.0.2:" & Port & "/live/M/Login.aspx?username=demo&password=p%26ss%2B1"), HttpWebRequest)
         other.ServicePoint.BindIPEndPointDelegate = Function(point, remote, retries) New IPEndPoint(IPAddress.Parse("127.0.0.2"), 0)
         other.GetResponse().Close()
     End Sub
