@@ -42,7 +42,7 @@ Partial Class MDIMain
         Me.mnuexit = New System.Windows.Forms.ToolStripMenuItem()
         Me.ViewMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnumarketwatch = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnuaddcolumn = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnucostingrate = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuaboutus = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip = New System.Windows.Forms.MenuStrip()
@@ -54,8 +54,8 @@ Partial Class MDIMain
         Me.mnubackcolor = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuhigh = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnulow = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnubachhigh = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnubacklow = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuforehigh = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuforelow = New System.Windows.Forms.ToolStripMenuItem()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.ColorDialog1 = New System.Windows.Forms.ColorDialog()
         Me.FontDialog1 = New System.Windows.Forms.FontDialog()
@@ -228,7 +228,7 @@ Partial Class MDIMain
         '
         'ViewMenu
         '
-        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnumarketwatch, Me.mnuaddcolumn, Me.AllAlertsToolStripMenuItem})
+        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnumarketwatch, Me.mnucostingrate, Me.AllAlertsToolStripMenuItem})
         Me.ViewMenu.Name = "ViewMenu"
         Me.ViewMenu.Size = New System.Drawing.Size(48, 20)
         Me.ViewMenu.Text = "&View"
@@ -239,11 +239,11 @@ Partial Class MDIMain
         Me.mnumarketwatch.Size = New System.Drawing.Size(192, 22)
         Me.mnumarketwatch.Text = "&MarketWatch"
         '
-        'mnuaddcolumn
+        'mnucostingrate
         '
-        Me.mnuaddcolumn.Name = "mnuaddcolumn"
-        Me.mnuaddcolumn.Size = New System.Drawing.Size(192, 22)
-        Me.mnuaddcolumn.Text = "Costing Rate Setting"
+        Me.mnucostingrate.Name = "mnucostingrate"
+        Me.mnucostingrate.Size = New System.Drawing.Size(192, 22)
+        Me.mnucostingrate.Text = "Costing Rate Setting"
         '
         'HelpMenu
         '
@@ -270,7 +270,7 @@ Partial Class MDIMain
         '
         'SettingsMenu
         '
-        Me.SettingsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnurows, Me.mnucolumns, Me.mnufont, Me.mnuforecolor, Me.mnubackcolor, Me.mnuhigh, Me.mnulow, Me.mnubachhigh, Me.mnubacklow})
+        Me.SettingsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnurows, Me.mnucolumns, Me.mnufont, Me.mnuforecolor, Me.mnubackcolor, Me.mnuhigh, Me.mnulow, Me.mnuforehigh, Me.mnuforelow})
         Me.SettingsMenu.Name = "SettingsMenu"
         Me.SettingsMenu.Size = New System.Drawing.Size(66, 20)
         Me.SettingsMenu.Text = "Se&ttings"
@@ -317,17 +317,17 @@ Partial Class MDIMain
         Me.mnulow.Size = New System.Drawing.Size(230, 22)
         Me.mnulow.Text = "HighLight - Back &Low Color"
         '
-        'mnubachhigh
+        'mnuforehigh
         '
-        Me.mnubachhigh.Name = "mnubachhigh"
-        Me.mnubachhigh.Size = New System.Drawing.Size(230, 22)
-        Me.mnubachhigh.Text = "HighLight - Fore High Color"
+        Me.mnuforehigh.Name = "mnuforehigh"
+        Me.mnuforehigh.Size = New System.Drawing.Size(230, 22)
+        Me.mnuforehigh.Text = "HighLight - Fore High Color"
         '
-        'mnubacklow
+        'mnuforelow
         '
-        Me.mnubacklow.Name = "mnubacklow"
-        Me.mnubacklow.Size = New System.Drawing.Size(230, 22)
-        Me.mnubacklow.Text = "HighLight - Fore Low Color"
+        Me.mnuforelow.Name = "mnuforelow"
+        Me.mnuforelow.Size = New System.Drawing.Size(230, 22)
+        Me.mnuforelow.Text = "HighLight - Fore Low Color"
         '
         'Timer1
         '
@@ -497,9 +497,9 @@ Partial Class MDIMain
     Friend WithEvents chklst1 As System.Windows.Forms.CheckedListBox
     Friend WithEvents cmdok1 As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents mnubachhigh As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnubacklow As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuaddcolumn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuforehigh As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuforelow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnucostingrate As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lblval1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents lblval2 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip

@@ -356,21 +356,21 @@ Public Class MDIMain
         End If
     End Sub
 
-    Private Sub mnubachhigh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubachhigh.Click
+    Private Sub mnuforehigh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuforehigh.Click
         ColorDialog1.Color = ForeHigh
         ColorDialog1.ShowDialog()
         ForeHigh = ColorDialog1.Color
         SaveToFile()
     End Sub
 
-    Private Sub mnubacklow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnubacklow.Click
+    Private Sub mnuforelow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuforelow.Click
         ColorDialog1.Color = ForeLow
         ColorDialog1.ShowDialog()
         ForeLow = ColorDialog1.Color
         SaveToFile()
     End Sub
 
-    Private Sub mnuaddcolumn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuaddcolumn.Click
+    Private Sub mnucostingrate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnucostingrate.Click
         If Not IsNothing(CastingRate) Then
             If Not CastingRate.IsDisposed Then
                 CastingRate.Show()

@@ -116,7 +116,7 @@ Public Class JobTests
     Public Sub CostingRate()
         Ui.Start()
         OpenMarketWatch()
-        Run(Sub() Main.mnuaddcolumn.PerformClick())
+        Run(Sub() Main.mnucostingrate.PerformClick())
         Run(Sub()
                 CastingRate.chk1.Checked = True
                 CastingRate.cmbitem1.Text = "GOLD"
@@ -126,7 +126,7 @@ Public Class JobTests
                 CastingRate.Close()
             End Sub)
         Tick()
-        Run(Sub() Main.mnuaddcolumn.PerformClick())
+        Run(Sub() Main.mnucostingrate.PerformClick())
         Assert.Equal("Save: Costing Rate Saved|GOLD,Gold, 10g,10|Gold, 10g110.5|GOLD SILVER ZINC|True GOLD Gold, 10g 10", String.Join("|", Said(0), File.ReadAllText(Beside("CostSettings.txt")).Trim(), Ask(Function() Main.lblval1.Text),
                      Ask(Function() String.Join(" ", CastingRate.cmbitem1.Items.Cast(Of String)())),
                      Ask(Function() String.Join(" ", CastingRate.chk1.Checked, CastingRate.cmbitem1.Text, CastingRate.txtitem1.Text, CastingRate.txtval1.Text))))
@@ -197,7 +197,7 @@ Public Class JobTests
     Public Sub HighlightColours()
         Ui.Start()
         OpenMarketWatch()
-        For Each chosen In {Tuple.Create(Main.mnuhigh, Color.Lime), Tuple.Create(Main.mnulow, Color.Orange), Tuple.Create(Main.mnubachhigh, Color.Navy), Tuple.Create(Main.mnubacklow, Color.Maroon)}
+        For Each chosen In {Tuple.Create(Main.mnuhigh, Color.Lime), Tuple.Create(Main.mnulow, Color.Orange), Tuple.Create(Main.mnuforehigh, Color.Navy), Tuple.Create(Main.mnuforelow, Color.Maroon)}
             Pick = Sub() Main.ColorDialog1.Color = chosen.Item2
             Run(Sub() chosen.Item1.PerformClick())
         Next

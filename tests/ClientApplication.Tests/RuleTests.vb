@@ -68,7 +68,7 @@ Public Class RuleTests
     Public Sub CostingRowsUntickedAreSkippedAndTheRestPackedInFileOrder()
         Ui.Start()
         OpenMarketWatch()
-        Run(Sub() Main.mnuaddcolumn.PerformClick())
+        Run(Sub() Main.mnucostingrate.PerformClick())
         Run(Sub()
                 CastingRate.cmbitem1.Text = "GOLD"
                 CastingRate.txtval1.Text = "1"
@@ -85,7 +85,7 @@ Public Class RuleTests
             End Sub)
         Assert.Equal({"ZINC,Zn,2", "SILVER,Ag,3"}, File.ReadAllLines(Beside("CostSettings.txt")))
         Assert.Equal("ZINC SILVER ", String.Join(" ", AItem1, AItem2, AItem3))
-        Run(Sub() Main.mnuaddcolumn.PerformClick())
+        Run(Sub() Main.mnucostingrate.PerformClick())
         Assert.Equal("True ZINC True SILVER False", Ask(Function() String.Join(" ", CastingRate.chk1.Checked, CastingRate.cmbitem1.Text, CastingRate.chk2.Checked, CastingRate.cmbitem2.Text, CastingRate.chk5.Checked)))
     End Sub
 
