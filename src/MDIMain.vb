@@ -20,7 +20,6 @@ Public Class MDIMain
     Dim answer As String
     Dim sr As StreamReader
     Dim st As Stream
-    Dim flag As Boolean
     Dim i As Integer
     Dim o As Object
     Dim tc As System.ComponentModel.TypeConverter
@@ -188,10 +187,7 @@ Public Class MDIMain
     Private Sub mnuexit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuexit.Click
 
         Try
-            Dim str As String
-            str = CStr(MessageBox.Show("Are You Sure Want To Quit From This Application ?", "Ralridor SMS Live", MessageBoxButtons.YesNo, MessageBoxIcon.Question))
-
-            If str = vbNo Then
+            If MessageBox.Show("Are You Sure Want To Quit From This Application ?", "Ralridor SMS Live", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                 Exit Sub
             End If
             If LoggedIn = True Then

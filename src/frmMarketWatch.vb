@@ -140,13 +140,10 @@ Public Class frmMarketWatch
         utcOffset = tz.GetUtcOffset(CDate(line0))
         crTime = utc0.AddSeconds(utcOffset.Seconds)
         Dim dt As DateTime
-        Dim rst(5), ans(5) As String
         dt = crTime.AddHours(5)
         dt = dt.AddMinutes(30)
         dt = dt.AddSeconds(0)
-        Dim Data As String
-        Data = dt.ToString("H:mm:ss")
-        Return Data
+        Return dt.ToString("H:mm:ss")
     End Function
     Private Sub ReadData()
         Try
